@@ -1,0 +1,83 @@
+Imports Microsoft.Win32
+Imports System.IO
+Imports System.Xml
+Imports System.Xml.Linq
+''' <summary>
+''' Lists savegames and mod profiles from the game's documents folder and stores the chosen ones in
+''' the settings.
+''' </summary>
+Public Class savegameviewer
+
+    Dim ci As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CurrentCulture
+    Private Sub FolderCSVG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' If the key or the "Personal" value is missing, DocsPath keeps its previously saved
+        ' value.
+        Using regKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders")
+            If Not regKey Is Nothing Then
+                Dim x As Object = regKey.GetValue("Personal")
+                If Not x Is Nothing Then
+                    My.Settings.DocsPath = x
+                    My.Settings.Save()
+                    Settings.txtConfigFile.Text = Convert.ToString(My.Settings.DocsPath) & "\my games\FarmingSimulator2015\gameSettings.xml"
+                End If
+
+            End If
+        End Using
+        ' GetDirectories throws if this folder does not exist.
+        Dim di As New IO.DirectoryInfo(IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\"))
+
+
+        Dim diar1 = di.GetDirectories("savegame*.*")
+        With ComboBox2
+            .ValueMember = "FullName"
+            .DisplayMember = "Name"
+            .SelectedIndex = -1
+            .Sorted = True
+        End With
+        Dim xMapName As String = ""
+        For Each dra As IO.DirectoryInfo In diar1
+            Dim sConfigFilePath As String = IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\" + dra.ToString + "\careerSavegame.xml")
+            If Not IO.File.Exists(sConfigFilePath) Then
+                ' With Sorted set, the "ZZZ_" prefix pushes savegames without careerSavegame.xml
+                ' to the end of the list.
+                xMapName = "ZZZ_No Map - "
+            Else
+                Dim table As IEnumerable(Of XAttribute) = XDocument.Load(sConfigFilePath).Root.Attributes("mapId")
+                For Each xAttr As XAttribute In table
+                    ' The map label is mapId up to its first dot. For example, "abc.def" becomes
+                    ' "abc -", and the item reads "abc -savegame1".
+                    xMapName = (xAttr.Value.ToString.Split("."c))(0) & " -"
+                Next
+            End If
+            ComboBox2.Items.Add(xMapName + dra.ToString)
+        Next dra
+
+
+        Dim di2 As New IO.DirectoryInfo(IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\mods\profiles\"))
+        Dim diar2 = di2.GetDirectories("*.*")
+        For Each dra As IO.DirectoryInfo In diar2
+            ComboBox3.Items.Add(dra.ToString)
+        Next dra
+    End Sub
+
+    Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged
+        Dim indexItem As Integer = ComboBox2.SelectedIndex
+        ' Only the text before the first hyphen is stored. For "abc -savegame1" that is "abc ",
+        ' the map label, not the folder name.
+        Dim selItemaa As Object = ComboBox2.SelectedItem.ToString.Split("-"c)(0)
+        My.Settings.SaveGame = selItemaa.ToString
+        My.Settings.Save()
+        MessageBox.Show("Selected Item Text: " & selItemaa.ToString & vbCrLf & "Index: " & indexItem.ToString)
+    End Sub
+
+    Private Sub ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox3.SelectedIndexChanged
+        Dim indexItem As Integer = ComboBox3.SelectedIndex
+        Dim selItemaa As Object = ComboBox3.SelectedItem.ToString
+        ' The stored value is the profile folder name.
+        My.Settings.ProfileGame = selItemaa.ToString
+        My.Settings.Save()
+        MessageBox.Show("Selected Item Text: " & selItemaa.ToString & vbCrLf & "Index: " & indexItem.ToString)
+
+    End Sub
+
+End Class
