@@ -36,7 +36,7 @@ Public Class savegameviewer
         End With
         Dim xMapName As String = ""
         For Each dra As IO.DirectoryInfo In diar1
-            Dim sConfigFilePath As String = IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\" + dra.ToString + "\careerSavegame.xml")
+            Dim sConfigFilePath As String = IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\" + dra.Name + "\careerSavegame.xml")
             If Not IO.File.Exists(sConfigFilePath) Then
                 ' With Sorted set, the "ZZZ_" prefix pushes savegames without careerSavegame.xml
                 ' to the end of the list.
@@ -49,14 +49,14 @@ Public Class savegameviewer
                     xMapName = (xAttr.Value.ToString.Split("."c))(0) & " -"
                 Next
             End If
-            ComboBox2.Items.Add(xMapName + dra.ToString)
+            ComboBox2.Items.Add(xMapName + dra.Name)
         Next dra
 
 
         Dim di2 As New IO.DirectoryInfo(IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\mods\profiles\"))
         Dim diar2 = di2.GetDirectories("*.*")
         For Each dra As IO.DirectoryInfo In diar2
-            ComboBox3.Items.Add(dra.ToString)
+            ComboBox3.Items.Add(dra.Name)
         Next dra
     End Sub
 
