@@ -23,14 +23,20 @@ Partial Class Form1
         Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSettings = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSavegames = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuProfiles = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuNewProfile = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuWelcome = New System.Windows.Forms.ToolStripMenuItem()
+        Me.dgvMods = New System.Windows.Forms.DataGridView()
+        Me.colMod = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.colType = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.MenuStrip1.SuspendLayout()
+        CType(Me.dgvMods, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuHelp})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuProfiles, Me.mnuHelp})
         Me.MenuStrip1.Name = "MenuStrip1"
         '
         'mnuFile
@@ -40,20 +46,46 @@ Partial Class Form1
         Me.mnuSettings.Text = "&Settings..."
         Me.mnuSavegames.Text = "Save&games..."
         '
+        'mnuProfiles
+        '
+        Me.mnuProfiles.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNewProfile})
+        Me.mnuProfiles.Text = "&Profiles"
+        Me.mnuNewProfile.Text = "&New profile..."
+        '
         'mnuHelp
         '
         Me.mnuHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuWelcome})
         Me.mnuHelp.Text = "&Help"
         Me.mnuWelcome.Text = "&Welcome"
         '
+        'dgvMods
+        '
+        Me.dgvMods.AllowUserToAddRows = False
+        Me.dgvMods.AllowUserToDeleteRows = False
+        Me.dgvMods.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colMod, Me.colType})
+        Me.dgvMods.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.dgvMods.Name = "dgvMods"
+        Me.dgvMods.RowHeadersVisible = False
+        Me.dgvMods.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
+        Me.colMod.HeaderText = "Mod"
+        Me.colMod.Name = "colMod"
+        Me.colMod.ReadOnly = True
+        Me.colMod.Width = 250
+        Me.colType.HeaderText = "Type"
+        Me.colType.Name = "colType"
+        Me.colType.ReadOnly = True
+        Me.colType.Width = 60
+        '
         'Form1
         '
         Me.ClientSize = New System.Drawing.Size(1000, 600)
+        Me.Controls.Add(Me.dgvMods)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "Form1"
         Me.Text = "FS15-ModmanagerPro"
         Me.MenuStrip1.ResumeLayout(False)
+        CType(Me.dgvMods, System.ComponentModel.ISupportInitialize).EndInit()
         Me.MenuStrip1.PerformLayout()
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -64,6 +96,11 @@ Partial Class Form1
     Friend WithEvents mnuFile As ToolStripMenuItem
     Friend WithEvents mnuSettings As ToolStripMenuItem
     Friend WithEvents mnuSavegames As ToolStripMenuItem
+    Friend WithEvents mnuProfiles As ToolStripMenuItem
+    Friend WithEvents mnuNewProfile As ToolStripMenuItem
     Friend WithEvents mnuHelp As ToolStripMenuItem
     Friend WithEvents mnuWelcome As ToolStripMenuItem
+    Friend WithEvents dgvMods As DataGridView
+    Friend WithEvents colMod As DataGridViewTextBoxColumn
+    Friend WithEvents colType As DataGridViewTextBoxColumn
 End Class

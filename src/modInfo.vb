@@ -433,8 +433,8 @@ Public Class modInfo
     End Function
     Private Shared Function isInsideFolder(ByVal sBase As String, ByVal sEntryName As String) As Boolean
         Try
-            ' The trailing backslash keeps C:\Temp2\x from counting as inside C:\Temp.
-            Dim sRoot As String = Path.GetFullPath(sBase).TrimEnd("\"c) & "\"
+            ' The trailing separator keeps C:\Temp2\x from counting as inside C:\Temp.
+            Dim sRoot As String = Path.GetFullPath(sBase).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
             Dim sTarget As String = Path.GetFullPath(Path.Combine(sRoot, sEntryName.Replace("/"c, "\"c)))
             Return sTarget.StartsWith(sRoot, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception

@@ -129,7 +129,7 @@ Module XMLSettings
         If Not sProfiles Is Nothing Then
             Try
                 For i = 0 To sProfiles.Length - 1
-                    Dim sProfile() As String = sProfiles(i).Split("\")
+                    Dim sProfile() As String = sProfiles(i).Split("\"c, "/"c)
                     sProfiles(i) = sProfile(sProfile.Length - 1)
                 Next
             Catch ex As Exception

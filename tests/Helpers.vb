@@ -23,4 +23,40 @@ Module Helpers
         Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory(Path.Combine(sDir, "stubs", "documents"), sCopy)
         Return sCopy
     End Function
+
+    ''' <summary>
+    ''' A modDesc.xml with an English title and description; sMore goes inside modDesc.
+    ''' </summary>
+    Function ModDesc(ByVal sTitle As String, ByVal sMore As String) As String
+        Return "<modDesc><author>Tester</author><version>1.0</version><title><en>" & sTitle & "</en></title>" &
+            "<description><en>About " & sTitle & "</en></description>" & sMore & "</modDesc>"
+    End Function
+
+    ''' <summary>
+    ''' Writes a zip that holds the given entries, each a name followed by its content (a String or
+    ''' a Byte array).
+    ''' </summary>
+    Sub MakeZip(ByVal sZip As String, ParamArray oEntries() As Object)
+        Using zf As New Ionic.Zip.ZipFile()
+            For i As Integer = 0 To oEntries.Length - 1 Step 2
+                If TypeOf oEntries(i + 1) Is String Then
+                    zf.AddEntry(oEntries(i), CStr(oEntries(i + 1)))
+                Else
+                    zf.AddEntry(oEntries(i), CType(oEntries(i + 1), Byte()))
+                End If
+            Next
+            zf.Save(sZip)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Settings that point at a copy of the stand-in documents folder and at sRepository, written
+    ''' to a fresh settings file; returns the copy's game folder (where gameSettings.xml is).
+    ''' </summary>
+    Function SettingsFor(ByVal sRepository As String) As String
+        Dim sGame As String = Path.Combine(CopyOfDocuments(), "my games", "FarmingSimulator2015")
+        FS15_ModmanagerPro.Form1.sSettingsFile = Path.Combine(NewTempFolder(), "settings.xml")
+        FS15_ModmanagerPro.XMLSettings.savesettings(Path.Combine(sGame, "gameSettings.xml"), sRepository, "", "False")
+        Return sGame
+    End Function
 End Module
