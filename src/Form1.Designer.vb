@@ -25,8 +25,13 @@ Partial Class Form1
         Me.mnuSavegames = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuProfiles = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuNewProfile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuActivate = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuReset = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuStartGame = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuWelcome = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
+        Me.lblActiveProfile = New System.Windows.Forms.ToolStripStatusLabel()
         Me.dgvMods = New System.Windows.Forms.DataGridView()
         Me.colMod = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colType = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -36,7 +41,7 @@ Partial Class Form1
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuProfiles, Me.mnuHelp})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuProfiles, Me.mnuStartGame, Me.mnuHelp})
         Me.MenuStrip1.Name = "MenuStrip1"
         '
         'mnuFile
@@ -48,9 +53,17 @@ Partial Class Form1
         '
         'mnuProfiles
         '
-        Me.mnuProfiles.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNewProfile})
+        Me.mnuProfiles.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNewProfile, Me.mnuActivate, Me.mnuReset})
         Me.mnuProfiles.Text = "&Profiles"
         Me.mnuNewProfile.Text = "&New profile..."
+        Me.mnuActivate.Text = "&Activate the selected profile"
+        Me.mnuReset.Text = "&Turn the profile override off"
+        Me.mnuStartGame.Text = "Start &game"
+        '
+        'StatusStrip1
+        '
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.lblActiveProfile})
+        Me.StatusStrip1.Name = "StatusStrip1"
         '
         'mnuHelp
         '
@@ -81,6 +94,7 @@ Partial Class Form1
         Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.Controls.Add(Me.dgvMods)
         Me.Controls.Add(Me.MenuStrip1)
+        Me.Controls.Add(Me.StatusStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "Form1"
         Me.Text = "FS15-ModmanagerPro"
@@ -98,7 +112,12 @@ Partial Class Form1
     Friend WithEvents mnuSavegames As ToolStripMenuItem
     Friend WithEvents mnuProfiles As ToolStripMenuItem
     Friend WithEvents mnuNewProfile As ToolStripMenuItem
+    Friend WithEvents mnuActivate As ToolStripMenuItem
+    Friend WithEvents mnuReset As ToolStripMenuItem
+    Friend WithEvents mnuStartGame As ToolStripMenuItem
     Friend WithEvents mnuHelp As ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents lblActiveProfile As ToolStripStatusLabel
     Friend WithEvents mnuWelcome As ToolStripMenuItem
     Friend WithEvents dgvMods As DataGridView
     Friend WithEvents colMod As DataGridViewTextBoxColumn

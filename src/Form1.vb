@@ -72,6 +72,46 @@ Public Class Form1
         For Each sFolder As String In IO.Directory.GetDirectories(sSettings(1)).OrderBy(Function(s) s)
             addModRow(IO.Path.GetFileName(sFolder), "folder")
         Next
+        showActiveProfile()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the profile that gameSettings.xml points the game at; a missing file ("-1"), an
+    ''' override turned off or a folder that is no profile show as none.
+    ''' </summary>
+    Private Sub showActiveProfile()
+        Dim sActive() As String = FS15ConfigFile.readActiveConfiguration(sSettings(0))
+        If sActive(0) <> "-1" AndAlso dgvMods.Columns.Contains(sActive(0)) AndAlso dgvMods.Columns(sActive(0)).Index >= 2 Then
+            lblActiveProfile.Text = "Active profile: " & sActive(0)
+        Else
+            lblActiveProfile.Text = "Active profile: none"
+        End If
+    End Sub
+
+    Private Sub mnuActivate_Click(sender As Object, e As EventArgs) Handles mnuActivate.Click
+        ' replaceConfig takes the profile from the column of the selected cell.
+        If dgvMods.SelectedCells.Count = 0 OrElse dgvMods.SelectedCells(0).ColumnIndex < 2 Then
+            MsgBox("Please select a cell in the column of the profile to activate.", MsgBoxStyle.Information)
+            Return
+        End If
+        FS15ConfigFile.replaceConfig(sSettings(0), sProfilesFolder, dgvMods)
+        showActiveProfile()
+    End Sub
+
+    Private Sub mnuReset_Click(sender As Object, e As EventArgs) Handles mnuReset.Click
+        FS15ConfigFile.resetConfig(sSettings(0))
+        showActiveProfile()
+    End Sub
+
+    Private Sub mnuStartGame_Click(sender As Object, e As EventArgs) Handles mnuStartGame.Click
+        If sSettings(3) = "True" Then
+            MsgBox("Please connect your game controller before the game starts.", MsgBoxStyle.Information)
+        End If
+        Try
+            Process.Start(sSettings(2))
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
     End Sub
 
     Private Sub addModRow(ByVal sMod As String, ByVal sType As String)
