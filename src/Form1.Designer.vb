@@ -33,6 +33,9 @@ Partial Class Form1
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.lblActiveProfile = New System.Windows.Forms.ToolStripStatusLabel()
         Me.dgvMods = New System.Windows.Forms.DataGridView()
+        Me.pnlDetails = New System.Windows.Forms.Panel()
+        Me.txtDetails = New System.Windows.Forms.TextBox()
+        Me.lvImages = New System.Windows.Forms.ListView()
         Me.colMod = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colType = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.MenuStrip1.SuspendLayout()
@@ -89,10 +92,27 @@ Partial Class Form1
         Me.colType.ReadOnly = True
         Me.colType.Width = 60
         '
+        'pnlDetails
+        '
+        Me.pnlDetails.Controls.Add(Me.lvImages)
+        Me.pnlDetails.Controls.Add(Me.txtDetails)
+        Me.pnlDetails.Dock = System.Windows.Forms.DockStyle.Right
+        Me.pnlDetails.Name = "pnlDetails"
+        Me.pnlDetails.Width = 360
+        Me.txtDetails.Dock = System.Windows.Forms.DockStyle.Top
+        Me.txtDetails.Height = 180
+        Me.txtDetails.Multiline = True
+        Me.txtDetails.Name = "txtDetails"
+        Me.txtDetails.ReadOnly = True
+        Me.txtDetails.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.lvImages.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lvImages.Name = "lvImages"
+        '
         'Form1
         '
         Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.Controls.Add(Me.dgvMods)
+        Me.Controls.Add(Me.pnlDetails)
         Me.Controls.Add(Me.MenuStrip1)
         Me.Controls.Add(Me.StatusStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
@@ -122,4 +142,7 @@ Partial Class Form1
     Friend WithEvents dgvMods As DataGridView
     Friend WithEvents colMod As DataGridViewTextBoxColumn
     Friend WithEvents colType As DataGridViewTextBoxColumn
+    Friend WithEvents pnlDetails As Panel
+    Friend WithEvents txtDetails As TextBox
+    Friend WithEvents lvImages As ListView
 End Class

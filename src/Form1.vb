@@ -72,6 +72,7 @@ Public Class Form1
         For Each sFolder As String In IO.Directory.GetDirectories(sSettings(1)).OrderBy(Function(s) s)
             addModRow(IO.Path.GetFileName(sFolder), "folder")
         Next
+        If dgvMods.CurrentRow IsNot Nothing Then showModDetails(dgvMods.CurrentRow.Cells(0).Value)
         showActiveProfile()
     End Sub
 
@@ -159,6 +160,33 @@ Public Class Form1
         If CBool(cell.Value) = isLinked(sProfile, sMod) Then Return
         linkMod(sProfile, sMod, CBool(cell.Value))
         cell.Value = isLinked(sProfile, sMod)
+    End Sub
+
+    Private Sub dgvMods_CurrentCellChanged(sender As Object, e As EventArgs) Handles dgvMods.CurrentCellChanged
+        ' While a row is being added its cells are still empty; fillModList shows it afterwards.
+        If dgvMods.CurrentCell IsNot Nothing AndAlso dgvMods.CurrentRow.Cells(0).Value IsNot Nothing Then showModDetails(dgvMods.CurrentRow.Cells(0).Value)
+    End Sub
+
+    ''' <summary>
+    ''' Shows what a modInfo reads from the mod (a zip or an unpacked folder of the repository):
+    ''' title, author, version, size, description and the preview images.
+    ''' </summary>
+    Private Sub showModDetails(ByVal sMod As String)
+        If lvImages.LargeImageList IsNot Nothing Then lvImages.LargeImageList.Dispose()
+        lvImages.Items.Clear()
+        Try
+            Using mi As New modInfo(IO.Path.Combine(sSettings(1), sMod))
+                ' A zip's size is in kilobytes, a folder's in bytes.
+                txtDetails.Text = "Title: " & mi.sTitle & "Author: " & mi.sAuthor & "Version: " & mi.sVersion &
+                    "Size: " & If(mi.bIsDirectory, Math.Round(mi.dFilesize / 1024, 0), mi.dFilesize) & " KB" & vbCrLf & vbCrLf & mi.sDescription
+                lvImages.LargeImageList = mi.ilImagelist
+                For i As Integer = 0 To mi.ilImagelist.Images.Count - 1
+                    lvImages.Items.Add("", i)
+                Next
+            End Using
+        Catch ex As Exception
+            txtDetails.Text = ex.Message
+        End Try
     End Sub
 
     Private Sub mnuNewProfile_Click(sender As Object, e As EventArgs) Handles mnuNewProfile.Click

@@ -28,7 +28,7 @@ Public Class modInfo
             ' folder exists. Otherwise it is still treated as a zip.
             If IO.Directory.Exists(Path.GetDirectoryName(sFilename) & "\" & Path.GetFileNameWithoutExtension(sFilename)) Then
                 bIsDirectory = True
-                sFilename = Path.GetDirectoryName(sFilename) & "\" & Path.GetFileNameWithoutExtension(sFilename)
+                sFilename = Path.GetDirectoryName(sFilename) & Path.DirectorySeparatorChar & Path.GetFileNameWithoutExtension(sFilename)
             Else
                 bIsDirectory = False
             End If
@@ -43,7 +43,7 @@ Public Class modInfo
         Else
             Dim di As New IO.DirectoryInfo(sFilename)
             dFilesize = DirSize(di)
-            mai = readDescription(sFilename & "\moddesc.xml", "en")
+            mai = readDescription(sFilename & "\modDesc.xml", "en")
 
         End If
 
@@ -148,7 +148,7 @@ Public Class modInfo
                     ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
                     ' Zip entry names use "/"; the extracted file sits at the same relative path
                     ' under TEMP.
-                    sImageFile = sTemp & "\" & ze.FileName.Replace("/"c, "\"c)
+                    sImageFile = sTemp & Path.DirectorySeparatorChar & ze.FileName.Replace("/"c, Path.DirectorySeparatorChar)
                     Using ms As New MemoryStream()
                         Using img As MagickImage = New MagickImage(sImageFile)
                             img.Format = MagickFormat.Bmp
@@ -170,7 +170,7 @@ Public Class modInfo
                 For Each ze As ZipEntry In zfiles
                     If Not isInsideFolder(sTemp, ze.FileName) Then Continue For
                     ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
-                    sImageFile = sTemp & "\" & ze.FileName.Replace("/"c, "\"c)
+                    sImageFile = sTemp & Path.DirectorySeparatorChar & ze.FileName.Replace("/"c, Path.DirectorySeparatorChar)
                     Using ms As New MemoryStream()
                         Using img As MagickImage = New MagickImage(sImageFile)
                             img.Format = MagickFormat.Bmp
@@ -194,7 +194,7 @@ Public Class modInfo
             For Each ze As ZipEntry In zfiles0
                 If Not isInsideFolder(sTemp, ze.FileName) Then Continue For
                 ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
-                sImageFile = sTemp & "\" & ze.FileName.Replace("/"c, "\"c)
+                sImageFile = sTemp & Path.DirectorySeparatorChar & ze.FileName.Replace("/"c, Path.DirectorySeparatorChar)
                 If sIconFileName = "" Or Not sImageFile.Contains(sIconFileName) Then
                     Try
                         Using ms As New MemoryStream()
@@ -224,7 +224,7 @@ Public Class modInfo
                 For Each ze As ZipEntry In zfiles0alt
                     If Not isInsideFolder(sTemp, ze.FileName) Then Continue For
                     ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
-                    sImageFile = sTemp & "\" & ze.FileName.Replace("/"c, "\"c)
+                    sImageFile = sTemp & Path.DirectorySeparatorChar & ze.FileName.Replace("/"c, Path.DirectorySeparatorChar)
                     Using ms As New MemoryStream()
                         Using img As MagickImage = New MagickImage(sImageFile)
                             img.Format = MagickFormat.Bmp
@@ -262,9 +262,9 @@ Public Class modInfo
 
         ' With an empty icon name this tests the folder path itself, which File.Exists reports
         ' false.
-        If File.Exists(sModDirectory & "\" & sIconFileName) Then
+        If File.Exists(sModDirectory & Path.DirectorySeparatorChar & sIconFileName) Then
             Using ms As New MemoryStream()
-                Using img As MagickImage = New MagickImage(sModDirectory & "\" & sIconFileName)
+                Using img As MagickImage = New MagickImage(sModDirectory & Path.DirectorySeparatorChar & sIconFileName)
                     img.Format = MagickFormat.Bmp
                     img.Write(ms)
                     ilReturnList.Images.Add(Image.FromStream(ms))

@@ -2,6 +2,7 @@ Imports System.Globalization
 Imports Microsoft.Win32
 Imports FS15_ModmanagerPro
 
+<Collection("Program")>
 Public Class FirstRunTests
     <Fact>
     Public Sub SettingsDialogSavesOnOkAndShowsTheSavedSettings()

@@ -1,5 +1,17 @@
-' Tests share Form1.sSettingsFile, the culture and the registry, so they run one at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+''' <summary>
+''' Tests share Form1.sSettingsFile, the culture, TEMP and the registry, so they run one at a time,
+''' in one collection that starts Magick.NET's native library as the program's start does.
+''' </summary>
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramStart)
+End Class
+
+Public Class ProgramStart
+    Public Sub New()
+        Global.FS15_ModmanagerPro.My.MyApplication.loadMagickNative()
+    End Sub
+End Class
 
 ''' <summary>
 ''' Temporary folders, and copies of the stand-in documents folder in stubs/.
@@ -53,6 +65,12 @@ Module Helpers
     ''' Settings that point at a copy of the stand-in documents folder and at sRepository, written
     ''' to a fresh settings file; returns the copy's game folder (where gameSettings.xml is).
     ''' </summary>
+    Function Dds() As Byte()
+        Using img As New ImageMagick.MagickImage(ImageMagick.MagickColors.Red, 8, 8)
+            Return img.ToByteArray(ImageMagick.MagickFormat.Dds)
+        End Using
+    End Function
+
     Function SettingsFor(ByVal sRepository As String) As String
         Dim sGame As String = Path.Combine(CopyOfDocuments(), "my games", "FarmingSimulator2015")
         FS15_ModmanagerPro.Form1.sSettingsFile = Path.Combine(NewTempFolder(), "settings.xml")

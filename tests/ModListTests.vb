@@ -1,5 +1,6 @@
 Imports FS15_ModmanagerPro
 
+<Collection("Program")>
 Public Class ModListTests
     ''' <summary>
     ''' A repository with a mod, a map and a script zip, a zip that is no mod, and an unpacked

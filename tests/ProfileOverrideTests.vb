@@ -1,5 +1,6 @@
 Imports FS15_ModmanagerPro
 
+<Collection("Program")>
 Public Class ProfileOverrideTests
     ''' <summary>
     ''' The main window over a repository of one mod, with the cell of profile Farm1 selected.
