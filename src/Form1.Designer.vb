@@ -28,6 +28,7 @@ Partial Class Form1
         Me.mnuActivate = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuReset = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuStartGame = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSearch = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuHelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuWelcome = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
@@ -44,7 +45,7 @@ Partial Class Form1
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuProfiles, Me.mnuStartGame, Me.mnuHelp})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuProfiles, Me.mnuStartGame, Me.mnuSearch, Me.mnuHelp})
         Me.MenuStrip1.Name = "MenuStrip1"
         '
         'mnuFile
@@ -62,6 +63,8 @@ Partial Class Form1
         Me.mnuActivate.Text = "&Activate the selected profile"
         Me.mnuReset.Text = "&Turn the profile override off"
         Me.mnuStartGame.Text = "Start &game"
+        Me.mnuSearch.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.F), System.Windows.Forms.Keys)
+        Me.mnuSearch.Text = "Sea&rch"
         '
         'StatusStrip1
         '
@@ -135,6 +138,7 @@ Partial Class Form1
     Friend WithEvents mnuActivate As ToolStripMenuItem
     Friend WithEvents mnuReset As ToolStripMenuItem
     Friend WithEvents mnuStartGame As ToolStripMenuItem
+    Friend WithEvents mnuSearch As ToolStripMenuItem
     Friend WithEvents mnuHelp As ToolStripMenuItem
     Friend WithEvents StatusStrip1 As StatusStrip
     Friend WithEvents lblActiveProfile As ToolStripStatusLabel

@@ -22,6 +22,10 @@ Public Class Form1
     ''' mods\profiles beside gameSettings.xml; each folder in it is a profile.
     ''' </summary>
     Dim sProfilesFolder As String
+    ''' <summary>
+    ''' The last search text and the row of its last hit.
+    ''' </summary>
+    Dim clSearch As New clLastSearch
 
     ''' <summary>
     ''' Windows' call for a symbolic link; dwFlags 1 makes a link to a folder.
@@ -227,6 +231,37 @@ Public Class Form1
         Next
         loadModList()
     End Sub
+
+    Private Sub mnuSearch_Click(sender As Object, e As EventArgs) Handles mnuSearch.Click
+        Using dlg As New SearchMod()
+            dlg.txtSearch.Text = clSearch.sSearchString
+            dlg.ShowDialog()
+            If dlg.txtSearch.Text = "" Then Return
+            Dim iRow As Integer = findMod(dlg.txtSearch.Text)
+            If iRow < 0 Then
+                MsgBox("No further mod's name holds '" & dlg.txtSearch.Text & "'.", MsgBoxStyle.Information)
+            Else
+                dgvMods.CurrentCell = dgvMods.Rows(iRow).Cells(0)
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The next row whose mod name holds sText, ignoring case: after the last hit when the text is
+    ''' the same as last time, else from the top. -1 when there is none; the next search for the
+    ''' same text then starts from the top again.
+    ''' </summary>
+    Friend Function findMod(ByVal sText As String) As Integer
+        Dim iStart As Integer = If(sText = clSearch.sSearchString, clSearch.iOccurenceRow + 1, 0)
+        clSearch = New clLastSearch With {.sSearchString = sText, .iOccurenceRow = -1}
+        For i As Integer = iStart To dgvMods.Rows.Count - 1
+            If CStr(dgvMods.Rows(i).Cells(0).Value).IndexOf(sText, StringComparison.OrdinalIgnoreCase) >= 0 Then
+                clSearch.iOccurenceRow = i
+                Exit For
+            End If
+        Next
+        Return clSearch.iOccurenceRow
+    End Function
 
     Private Sub mnuSettings_Click(sender As Object, e As EventArgs) Handles mnuSettings.Click
         If Settings.ShowDialog() = DialogResult.OK Then loadModList()
