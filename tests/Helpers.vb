@@ -62,8 +62,7 @@ Module Helpers
     End Sub
 
     ''' <summary>
-    ''' Settings that point at a copy of the stand-in documents folder and at sRepository, written
-    ''' to a fresh settings file; returns the copy's game folder (where gameSettings.xml is).
+    ''' An 8 by 8 DDS image.
     ''' </summary>
     Function Dds() As Byte()
         Using img As New ImageMagick.MagickImage(ImageMagick.MagickColors.Red, 8, 8)
@@ -71,10 +70,17 @@ Module Helpers
         End Using
     End Function
 
-    Function SettingsFor(ByVal sRepository As String) As String
-        Dim sGame As String = Path.Combine(CopyOfDocuments(), "my games", "FarmingSimulator2015")
+    ''' <summary>
+    ''' The main window, shown, with settings (in a fresh settings file) that point at a copy of the
+    ''' stand-in documents folder and at sRepository; sGame gets the copy's game folder, where
+    ''' gameSettings.xml is.
+    ''' </summary>
+    Function MainWindowOver(ByVal sRepository As String, Optional ByRef sGame As String = Nothing) As FS15_ModmanagerPro.Form1
+        sGame = Path.Combine(CopyOfDocuments(), "my games", "FarmingSimulator2015")
         FS15_ModmanagerPro.Form1.sSettingsFile = Path.Combine(NewTempFolder(), "settings.xml")
         FS15_ModmanagerPro.XMLSettings.savesettings(Path.Combine(sGame, "gameSettings.xml"), sRepository, "", "False")
-        Return sGame
+        Dim f As New FS15_ModmanagerPro.Form1()
+        f.Show()
+        Return f
     End Function
 End Module

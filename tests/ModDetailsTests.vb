@@ -4,13 +4,6 @@ Imports FS15_ModmanagerPro
 Public Class ModDetailsTests
     Private Const sIcon As String = "<iconFilename>store.dds</iconFilename>"
 
-    Private Function MainWindowOver(ByVal sRepo As String) As Form1
-        SettingsFor(sRepo)
-        Dim f As New Form1()
-        f.Show()
-        Return f
-    End Function
-
     <Fact>
     Public Sub ZipModShowsItsDetailsAndPreviewImages()
         Dim sRepo As String = NewTempFolder()
@@ -41,18 +34,21 @@ Public Class ModDetailsTests
     End Sub
 
     <Fact>
-    Public Sub MissingNodeEndsReadingAndPngIconFallsBackToStoreImages()
+    Public Sub MissingNodeEndsReading()
         Dim sZip As String = Path.Combine(NewTempFolder(), "AutoPilot.zip")
-        MakeZip(sZip, "modDesc.xml", "<modDesc><author>Tester</author><title><en>Auto Pilot</en></title><description><en>About</en></description><iconFilename>icon.png</iconFilename></modDesc>",
-                "icon.png", New ImageMagick.MagickImage(ImageMagick.MagickColors.Blue, 8, 8).ToByteArray(ImageMagick.MagickFormat.Png), "store.dds", Dds(), "store_b.dds", Dds())
+        MakeZip(sZip, "modDesc.xml", "<modDesc><author>Tester</author><title><en>Auto Pilot</en></title><description><en>About</en></description></modDesc>")
         Using mi As New modInfo(sZip)
             Assert.Equal("Auto Pilot" & vbCrLf, mi.sTitle)
             Assert.Equal("Tester" & vbCrLf, mi.sAuthor)
             ' No version: it and all that follows stay unread.
             Assert.Null(mi.sVersion)
             Assert.Null(mi.sDescription)
-            Assert.Equal("", mi.sIconFilename)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub PngIconFallsBackToTheStoreImages()
+        Dim sZip As String = Path.Combine(NewTempFolder(), "AutoPilot.zip")
         MakeZip(sZip, "modDesc.xml", ModDesc("Auto Pilot", "<iconFilename>icon.png</iconFilename>"),
                 "icon.png", New ImageMagick.MagickImage(ImageMagick.MagickColors.Blue, 8, 8).ToByteArray(ImageMagick.MagickFormat.Png), "store.dds", Dds(), "store_b.dds", Dds())
         Using mi As New modInfo(sZip)

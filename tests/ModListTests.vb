@@ -24,9 +24,8 @@ Public Class ModListTests
     <Fact>
     Public Sub ListShowsEachModWithItsTypeAgainstEachProfile()
         Dim sRepo As String = Repository()
-        Dim sGame As String = SettingsFor(sRepo)
-        Using f As New Form1()
-            f.Show()
+        Dim sGame As String = Nothing
+        Using f As Form1 = MainWindowOver(sRepo, sGame)
             Dim types = f.dgvMods.Rows.Cast(Of DataGridViewRow)().ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
             Assert.Equal(4, types.Count)
             Assert.Equal("mod", types("FarmTractor.zip"))
@@ -45,9 +44,8 @@ Public Class ModListTests
     <Fact>
     Public Sub TickingACellLinksTheModAndUntickingRemovesOnlyTheLink()
         Dim sRepo As String = Repository()
-        Dim sGame As String = SettingsFor(sRepo)
-        Using f As New Form1()
-            f.Show()
+        Dim sGame As String = Nothing
+        Using f As Form1 = MainWindowOver(sRepo, sGame)
             For Each sMod As String In {"FarmTractor.zip", "BigBarn"}
                 Dim row As DataGridViewRow = f.dgvMods.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = sMod)
                 Dim sLink As String = Path.Combine(sGame, "mods", "profiles", "Farm2", sMod)
@@ -63,9 +61,7 @@ Public Class ModListTests
 
     <Fact>
     Public Sub NewProfileTakesTheLinksOfAProfileOrTheModsOfASavegame()
-        SettingsFor(Repository())
-        Using f As New Form1()
-            f.Show()
+        Using f As Form1 = MainWindowOver(Repository())
             f.linkMod("Farm1", "FarmTractor.zip", True)
             f.linkMod("Farm1", "HillsideMap.zip", True)
             f.makeProfile("Copy", "Farm1", "")

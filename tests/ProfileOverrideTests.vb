@@ -8,9 +8,9 @@ Public Class ProfileOverrideTests
     Private Function MainWindow(ByRef sGameSettings As String) As Form1
         Dim sRepo As String = NewTempFolder()
         MakeZip(Path.Combine(sRepo, "FarmTractor.zip"), "modDesc.xml", ModDesc("Farm Tractor", ""))
-        sGameSettings = Path.Combine(SettingsFor(sRepo), "gameSettings.xml")
-        Dim f As New Form1()
-        f.Show()
+        Dim sGame As String = Nothing
+        Dim f As Form1 = MainWindowOver(sRepo, sGame)
+        sGameSettings = Path.Combine(sGame, "gameSettings.xml")
         f.dgvMods.CurrentCell = f.dgvMods.Rows(0).Cells("Farm1")
         Return f
     End Function

@@ -8,9 +8,7 @@ Public Class SearchTests
         For Each sMod As String In {"AutoPilot", "FarmTractor", "FarmTrailer"}
             MakeZip(Path.Combine(sRepo, sMod & ".zip"), "modDesc.xml", ModDesc(sMod, ""))
         Next
-        SettingsFor(sRepo)
-        Using f As New Form1()
-            f.Show()
+        Using f As Form1 = MainWindowOver(sRepo)
             Assert.Equal(1, f.findMod("farm"))
             Assert.Equal(2, f.findMod("farm"))
             Assert.Equal(-1, f.findMod("farm"))
