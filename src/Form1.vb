@@ -134,7 +134,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Links the mod of the repository into the profile folder, or removes that link; the mod
-    ''' itself stays. A link that fails is reported and its cell shows the profile as it is.
+    ''' itself stays. A link that fails is reported.
     ''' </summary>
     Friend Sub linkMod(ByVal sProfile As String, ByVal sMod As String, ByVal bLink As Boolean)
         Dim sLink As String = IO.Path.Combine(sProfilesFolder, sProfile, sMod)
