@@ -9,7 +9,7 @@ Public Class ModDetailsTests
         Dim sRepo As String = NewTempFolder()
         MakeZip(Path.Combine(sRepo, "FarmTractor.zip"), "modDesc.xml", ModDesc("Farm Tractor", sIcon), "store.dds", Dds(), "store_b.dds", Dds())
         Using f As Form1 = MainWindowOver(sRepo)
-            f.dgvMods.CurrentCell = f.dgvMods.Rows(0).Cells(0)
+            ' The mod's row is the first, selected once the list is loaded.
             Assert.Contains("Title: Farm Tractor" & vbCrLf & "Author: Tester" & vbCrLf & "Version: 1.0" & vbCrLf & "Size: ", f.txtDetails.Text)
             Assert.EndsWith("About Farm Tractor" & vbCrLf, f.txtDetails.Text)
             ' The icon, then the other store image.
@@ -26,7 +26,7 @@ Public Class ModDetailsTests
         File.WriteAllBytes(Path.Combine(sMod, "store.dds"), Dds())
         File.WriteAllBytes(Path.Combine(sMod, "store", "store_b.dds"), Dds())
         Using f As Form1 = MainWindowOver(sRepo)
-            f.dgvMods.CurrentCell = f.dgvMods.Rows(0).Cells(0)
+            ' The mod's row is the first, selected once the list is loaded.
             Assert.StartsWith("Title: Big Barn" & vbCrLf & "Author: Tester", f.txtDetails.Text)
             ' An existing icon is the only image.
             Assert.Equal(1, f.lvImages.Items.Count)

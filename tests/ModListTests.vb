@@ -23,9 +23,7 @@ Public Class ModListTests
 
     <Fact>
     Public Sub ListShowsEachModWithItsTypeAgainstEachProfile()
-        Dim sRepo As String = Repository()
-        Dim sGame As String = Nothing
-        Using f As Form1 = MainWindowOver(sRepo, sGame)
+        Using f As Form1 = MainWindowOver(Repository())
             Dim types = f.dgvMods.Rows.Cast(Of DataGridViewRow)().ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
             Assert.Equal(4, types.Count)
             Assert.Equal("mod", types("FarmTractor.zip"))
