@@ -45,20 +45,18 @@ Public Class FS15ConfigFile
     Public Shared Sub resetConfig(ByVal sGameSettingsXML As String)
         Dim sLine As String = ""
 
-        Dim swNewConfig As New IO.StreamWriter(Environment.GetEnvironmentVariable("TEMP") & "\gameSettings.tmp", False)
-        Dim sr As New IO.StreamReader(sGameSettingsXML)
-        Do While Not sr.EndOfStream
-            sLine = sr.ReadLine()
-            If sLine.Contains("modsDirectoryOverride") Then
-                ' Replaces the whole line, so any other attributes on it are dropped.
-                sLine = "  <modsDirectoryOverride active=""False"" directory=""C:\Temp"" />"
-            End If
-            swNewConfig.WriteLine(sLine)
-        Loop
-        ' Both streams are closed before the delete and move, which fail on a file still held
-        ' open.
-        sr.Close()
-        swNewConfig.Close()
+        Using swNewConfig As New IO.StreamWriter(Environment.GetEnvironmentVariable("TEMP") & "\gameSettings.tmp", False), sr As New IO.StreamReader(sGameSettingsXML)
+            Do While Not sr.EndOfStream
+                sLine = sr.ReadLine()
+                If sLine.Contains("modsDirectoryOverride") Then
+                    ' Replaces the whole line, so any other attributes on it are dropped.
+                    sLine = "  <modsDirectoryOverride active=""False"" directory=""C:\Temp"" />"
+                End If
+                swNewConfig.WriteLine(sLine)
+            Loop
+            ' Both streams are closed at End Using, also when reading fails, before the delete and
+            ' move, which fail on a file still held open.
+        End Using
         ' File.Move throws when the target exists, so the original goes first.
         IO.File.Delete(sGameSettingsXML)
         IO.File.Move(Environment.GetEnvironmentVariable("TEMP") & "\gameSettings.tmp", sGameSettingsXML)
@@ -74,22 +72,22 @@ Public Class FS15ConfigFile
         Dim sContent As New Specialized.StringCollection
         Dim sReturn As String = ""
         Try
-            Dim sr As New IO.StreamReader(sGameSettingsXML)
-            Dim sLine As String = ""
-            Dim iCellIndex As Integer = dgv.SelectedCells(0).ColumnIndex
-            Dim sProfileName As String = dgv.Columns(iCellIndex).HeaderText
-            sReturn = sProfileName
-            sProfileName = sProfilesFolder & "\" & sProfileName
-            ' The whole file is read into memory first because it is written back to the same
-            ' path.
-            Do While Not sr.EndOfStream
-                sLine = sr.ReadLine()
-                If sLine.Contains("modsDirectoryOverride") Then
-                    sLine = String.Format("  <modsDirectoryOverride active=""True"" directory=""{0}"" />", sProfileName)
-                End If
-                sContent.Add(sLine)
-            Loop
-            sr.Close()
+            Using sr As New IO.StreamReader(sGameSettingsXML)
+                Dim sLine As String = ""
+                Dim iCellIndex As Integer = dgv.SelectedCells(0).ColumnIndex
+                Dim sProfileName As String = dgv.Columns(iCellIndex).HeaderText
+                sReturn = sProfileName
+                sProfileName = sProfilesFolder & "\" & sProfileName
+                ' The whole file is read into memory first because it is written back to the same
+                ' path.
+                Do While Not sr.EndOfStream
+                    sLine = sr.ReadLine()
+                    If sLine.Contains("modsDirectoryOverride") Then
+                        sLine = String.Format("  <modsDirectoryOverride active=""True"" directory=""{0}"" />", sProfileName)
+                    End If
+                    sContent.Add(sLine)
+                Loop
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly)
             Return sReturn

@@ -180,9 +180,8 @@ Public Class Form1
         lvImages.Items.Clear()
         Try
             Using mi As New modInfo(IO.Path.Combine(sSettings(1), sMod))
-                ' A zip's size is in kilobytes, a folder's in bytes.
                 txtDetails.Text = "Title: " & mi.sTitle & "Author: " & mi.sAuthor & "Version: " & mi.sVersion &
-                    "Size: " & If(mi.bIsDirectory, Math.Round(mi.dFilesize / 1024, 0), mi.dFilesize) & " KB" & vbCrLf & vbCrLf & mi.sDescription
+                    "Size: " & mi.dFilesize & " KB" & vbCrLf & vbCrLf & mi.sDescription
                 lvImages.LargeImageList = mi.ilImagelist
                 For i As Integer = 0 To mi.ilImagelist.Images.Count - 1
                     lvImages.Items.Add("", i)

@@ -36,13 +36,13 @@ Public Class modInfo
 
         Dim mai As modattributes
         If Not bIsDirectory Then
-            ' getSize gives kilobytes, while DirSize below gives bytes.
+            ' getSize gives kilobytes; the folder's bytes from DirSize are rounded to kilobytes too.
             dFilesize = getSize(sFilename)
             ' Only the English title and description are read.
             mai = readDescription(unzipModdesc(sFilename), "en")
         Else
             Dim di As New IO.DirectoryInfo(sFilename)
-            dFilesize = DirSize(di)
+            dFilesize = Math.Round(DirSize(di) / 1024, 0)
             mai = readDescription(sFilename & "\modDesc.xml", "en")
 
         End If
@@ -108,6 +108,8 @@ Public Class modInfo
 
             Dim mdfiles As ICollection(Of ZipEntry) = zf.SelectEntries("name=modDesc.xml")
             Try
+                ' An earlier mod's modDesc.xml left in TEMP must not be read for this one.
+                File.Delete(sTemp & "\modDesc.xml")
                 For Each ze As ZipEntry In mdfiles
                     ' Entries whose path resolves outside TEMP, such as ..\modDesc.xml, are
                     ' skipped.
@@ -117,6 +119,7 @@ Public Class modInfo
                 sModdesc = sTemp & "\modDesc.xml"
             Catch ex As Exception
             End Try
+            zf.Dispose()
             Return sModdesc
         Catch ex As Exception
             Return "zip file error"
@@ -244,6 +247,7 @@ Public Class modInfo
             End If
         End If
 
+        zf.Dispose()
         Return ilReturnList
     End Function
 
@@ -411,6 +415,7 @@ Public Class modInfo
                 End Try
             End If
         Next
+        zf.Dispose()
         Return mt
     End Function
     ''' <summary>

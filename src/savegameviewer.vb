@@ -36,6 +36,7 @@ Public Class savegameviewer
         End With
         Dim xMapName As String = ""
         For Each dra As IO.DirectoryInfo In diar1
+            xMapName = ""
             Dim sConfigFilePath As String = IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\" + dra.Name + "\careerSavegame.xml")
             If Not IO.File.Exists(sConfigFilePath) Then
                 ' With Sorted set, the "ZZZ_" prefix pushes savegames without careerSavegame.xml
@@ -54,17 +55,20 @@ Public Class savegameviewer
 
 
         Dim di2 As New IO.DirectoryInfo(IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\mods\profiles\"))
-        Dim diar2 = di2.GetDirectories("*.*")
-        For Each dra As IO.DirectoryInfo In diar2
-            ComboBox3.Items.Add(dra.Name)
-        Next dra
+        ' A missing profiles folder lists no profiles.
+        If di2.Exists Then
+            Dim diar2 = di2.GetDirectories("*.*")
+            For Each dra As IO.DirectoryInfo In diar2
+                ComboBox3.Items.Add(dra.Name)
+            Next dra
+        End If
     End Sub
 
     Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged
         Dim indexItem As Integer = ComboBox2.SelectedIndex
-        ' Only the text before the first hyphen is stored. For "abc -savegame1" that is "abc ",
-        ' the map label, not the folder name.
-        Dim selItemaa As Object = ComboBox2.SelectedItem.ToString.Split("-"c)(0)
+        ' The savegame folder name after the last hyphen is stored. For "abc -savegame1" that is
+        ' "savegame1".
+        Dim selItemaa As Object = ComboBox2.SelectedItem.ToString.Split("-"c).Last.Trim
         My.Settings.SaveGame = selItemaa.ToString
         My.Settings.Save()
         MessageBox.Show("Selected Item Text: " & selItemaa.ToString & vbCrLf & "Index: " & indexItem.ToString)

@@ -73,48 +73,48 @@ Module XMLSettings
 
         ' DTDs are ignored and no resolver is set, so no external resources are fetched while
         ' reading.
-        Dim reader As XmlReader = New XmlTextReader(Form1.sSettingsFile) With {.DtdProcessing = DtdProcessing.Ignore, .XmlResolver = Nothing}
+        Using reader As XmlReader = New XmlTextReader(Form1.sSettingsFile) With {.DtdProcessing = DtdProcessing.Ignore, .XmlResolver = Nothing}
 
-        With reader
-            ' Every element at any depth is scanned, and if an attribute name repeats, the last
-            ' value wins.
-            Do While .Read()
-                Select Case .NodeType
-                    Case XmlNodeType.Element
-                        ' Loop through the attributes collection.
-                        If .AttributeCount > 0 Then
-                            ' A failure inside the attribute loop is swallowed, and the values
-                            ' read so far are kept.
-                            Try
-                                While .MoveToNextAttribute
-                                    ' Store the value of a known attribute.
-                                    If .Name = "gamexmlfile" Then
-                                        sGameSettings(0) = .Value
-                                    End If
-                                    If .Name = "modrepository" Then
-                                        sGameSettings(1) = .Value
-                                    End If
-                                    If .Name = "gameexefile" Then
-                                        sGameSettings(2) = .Value
-                                    End If
-                                    If .Name = "gamecontrollerreminder" Then
-                                        ' The Boolean is stored as its string. Any text other than
-                                        ' exactly "True" becomes "False".
-                                        If .Value = "True" Then
-                                            sGameSettings(3) = True
-                                        Else
-                                            sGameSettings(3) = False
+            With reader
+                ' Every element at any depth is scanned, and if an attribute name repeats, the last
+                ' value wins.
+                Do While .Read()
+                    Select Case .NodeType
+                        Case XmlNodeType.Element
+                            ' Loop through the attributes collection.
+                            If .AttributeCount > 0 Then
+                                ' A failure inside the attribute loop is swallowed, and the values
+                                ' read so far are kept.
+                                Try
+                                    While .MoveToNextAttribute
+                                        ' Store the value of a known attribute.
+                                        If .Name = "gamexmlfile" Then
+                                            sGameSettings(0) = .Value
                                         End If
-                                    End If
-                                End While
-                            Catch ex As Exception
+                                        If .Name = "modrepository" Then
+                                            sGameSettings(1) = .Value
+                                        End If
+                                        If .Name = "gameexefile" Then
+                                            sGameSettings(2) = .Value
+                                        End If
+                                        If .Name = "gamecontrollerreminder" Then
+                                            ' The Boolean is stored as its string. Any text other than
+                                            ' exactly "True" becomes "False".
+                                            If .Value = "True" Then
+                                                sGameSettings(3) = True
+                                            Else
+                                                sGameSettings(3) = False
+                                            End If
+                                        End If
+                                    End While
+                                Catch ex As Exception
 
-                            End Try
-                        End If
-                End Select
-            Loop
-        End With
-        reader.Close()
+                                End Try
+                            End If
+                    End Select
+                Loop
+            End With
+        End Using
 
         readsettings = sGameSettings
     End Function

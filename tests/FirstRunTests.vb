@@ -35,6 +35,16 @@ Public Class FirstRunTests
                     f.Show()
                     Assert.Equal({"Hillside -savegame2", "Westbridge -savegame1", "ZZZ_No Map - savegame3"}, f.ComboBox2.Items.Cast(Of String)())
                     Assert.Equal({"Farm1", "Farm2"}, f.ComboBox3.Items.Cast(Of String)().OrderBy(Function(s) s))
+                    ' The chosen savegame is kept by its folder name.
+                    AnswerMessageBox(Sub() f.ComboBox2.SelectedIndex = 1)
+                    Assert.Equal("savegame1", Global.FS15_ModmanagerPro.My.MySettings.Default.SaveGame)
+                End Using
+                ' Without a profiles folder the viewer still opens.
+                Directory.Delete(Path.Combine(sDocs, "my games", "FarmingSimulator2015", "mods", "profiles"), True)
+                Using f As New savegameviewer()
+                    f.Show()
+                    Assert.True(f.Visible)
+                    Assert.Empty(f.ComboBox3.Items)
                 End Using
             Finally
                 If oldValue Is Nothing Then key.DeleteValue("Personal") Else key.SetValue("Personal", oldValue)

@@ -62,6 +62,21 @@ Module Helpers
     End Sub
 
     ''' <summary>
+    ''' Runs act, closing the message box that it opens (under Mono a form of its own).
+    ''' </summary>
+    Sub AnswerMessageBox(ByVal act As Action)
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.Modal).ToArray()
+                                       frm.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            act()
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' An 8 by 8 DDS image.
     ''' </summary>
     Function Dds() As Byte()

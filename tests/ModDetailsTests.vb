@@ -14,6 +14,9 @@ Public Class ModDetailsTests
             Assert.EndsWith("About Farm Tractor" & vbCrLf, f.txtDetails.Text)
             ' The icon, then the other store image.
             Assert.Equal(2, f.lvImages.Items.Count)
+            ' The zip is not held open once it is listed and shown.
+            Using New FileStream(Path.Combine(sRepo, "FarmTractor.zip"), FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            End Using
         End Using
     End Sub
 
