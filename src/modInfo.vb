@@ -144,9 +144,9 @@ Public Class modInfo
         ' used.
         If sIconFileName <> "" Then
             sIconFileName = sIconFileName.Replace(vbCrLf, "")
-            Dim sIconFn As ICollection(Of ZipEntry) = zf.SelectEntries(sIconFileName)
+            Dim zIconFiles As ICollection(Of ZipEntry) = zf.SelectEntries(sIconFileName)
             Try
-                For Each ze As ZipEntry In sIconFn
+                For Each ze As ZipEntry In zIconFiles
                     If Not isInsideFolder(sTemp, ze.FileName) Then Continue For
                     ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
                     ' Zip entry names use "/"; the extracted file sits at the same relative path
@@ -167,10 +167,9 @@ Public Class modInfo
             Catch ex As Exception
             End Try
         Else
-            Dim sStoreFiles As String = "pda_map.dds"
-            Dim zfiles As ICollection(Of ZipEntry) = zf.SelectEntries(sStoreFiles)
+            Dim zPdaMapFiles As ICollection(Of ZipEntry) = zf.SelectEntries("pda_map.dds")
             Try
-                For Each ze As ZipEntry In zfiles
+                For Each ze As ZipEntry In zPdaMapFiles
                     If Not isInsideFolder(sTemp, ze.FileName) Then Continue For
                     ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
                     sImageFile = sTemp & Path.DirectorySeparatorChar & ze.FileName.Replace("/"c, Path.DirectorySeparatorChar)
@@ -191,10 +190,9 @@ Public Class modInfo
         End If
 
         ' store*.dds previews follow; the icon's own file is skipped so it is not added twice.
-        Dim sStoreFiles0 As String = "name=store*.dds"
-        Dim zfiles0 As ICollection(Of ZipEntry) = zf.SelectEntries(sStoreFiles0)
+        Dim zStoreFiles As ICollection(Of ZipEntry) = zf.SelectEntries("name=store*.dds")
         Try
-            For Each ze As ZipEntry In zfiles0
+            For Each ze As ZipEntry In zStoreFiles
                 If Not isInsideFolder(sTemp, ze.FileName) Then Continue For
                 ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
                 sImageFile = sTemp & Path.DirectorySeparatorChar & ze.FileName.Replace("/"c, Path.DirectorySeparatorChar)
@@ -220,11 +218,10 @@ Public Class modInfo
         ' When nothing was found, the first three .dds entries are used. This loop has no Try, so
         ' a conversion error leaves the constructor.
         If ilReturnList.Images.Count = 0 Then
-            Dim sStoreFiles0alt As String = "name=*.dds"
-            Dim zfiles0alt As ICollection(Of ZipEntry) = zf.SelectEntries(sStoreFiles0alt)
+            Dim zDdsFiles As ICollection(Of ZipEntry) = zf.SelectEntries("name=*.dds")
             Dim i As Integer = 0
-            If zfiles0alt.Count > 0 Then
-                For Each ze As ZipEntry In zfiles0alt
+            If zDdsFiles.Count > 0 Then
+                For Each ze As ZipEntry In zDdsFiles
                     If Not isInsideFolder(sTemp, ze.FileName) Then Continue For
                     ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
                     sImageFile = sTemp & Path.DirectorySeparatorChar & ze.FileName.Replace("/"c, Path.DirectorySeparatorChar)
@@ -339,17 +336,17 @@ Public Class modInfo
         Try
 
             Dim objReader As IO.StreamReader = IO.File.OpenText(sXMLFile)
-            Dim strCurrentLine As String = objReader.ReadToEnd
+            Dim strContent As String = objReader.ReadToEnd
             objReader.Close()
 
             ' Leading whitespace before an XML declaration makes XmlDocument.Load fail.
-            strCurrentLine = strCurrentLine.Trim()
+            strContent = strContent.Trim()
             ' A bare ampersand is not well-formed XML; only one with a space on each side is
             ' replaced.
-            strCurrentLine = strCurrentLine.Replace(" & ", " and ")
+            strContent = strContent.Replace(" & ", " and ")
 
             Dim objWriter As IO.StreamWriter = IO.File.CreateText(sTemp)
-            objWriter.WriteLine(strCurrentLine)
+            objWriter.WriteLine(strContent)
             objWriter.Close()
             Return sTemp
         Catch ex As Exception
@@ -381,11 +378,11 @@ Public Class modInfo
             ' The match needs the exact name with no folder, ignoring case.
             If sEntryName.ToLower = "moddesc.xml" Then
                 mt.isMod = True
-                Dim mts As ICollection(Of ZipEntry) = zf.SelectEntries("name=modDesc.xml")
+                Dim mdfiles As ICollection(Of ZipEntry) = zf.SelectEntries("name=modDesc.xml")
                 ' Only the first match is examined; if extraction or loading fails, isMod stays
                 ' True and the other flags stay False.
                 Try
-                    For Each ze As ZipEntry In mts
+                    For Each ze As ZipEntry In mdfiles
                         If Not isInsideFolder(sTemp, ze.FileName) Then Continue For
                         ze.Extract(sTemp, ExtractExistingFileAction.OverwriteSilently)
                     Next
