@@ -9,16 +9,16 @@ Imports System.Xml.Linq
 Public Class savegameviewer
 
     Dim ci As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CurrentCulture
-    Private Sub FolderCSVG_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub savegameviewer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' If the key or the "Personal" value is missing, DocsPath keeps its previously saved
         ' value.
         Using regKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders")
             If Not regKey Is Nothing Then
-                Dim x As Object = regKey.GetValue("Personal")
-                If Not x Is Nothing Then
-                    My.Settings.DocsPath = x
+                Dim oDocsPath As Object = regKey.GetValue("Personal")
+                If Not oDocsPath Is Nothing Then
+                    My.Settings.DocsPath = oDocsPath
                     My.Settings.Save()
-                    Settings.txtConfigFile.Text = Convert.ToString(My.Settings.DocsPath) & "\my games\FarmingSimulator2015\gameSettings.xml"
+                    Settings.txtConfigFile.Text = My.Settings.DocsPath & "\my games\FarmingSimulator2015\gameSettings.xml"
                 End If
 
             End If
@@ -34,23 +34,23 @@ Public Class savegameviewer
             .SelectedIndex = -1
             .Sorted = True
         End With
-        Dim xMapName As String = ""
+        Dim sMapName As String = ""
         For Each dra As IO.DirectoryInfo In diar1
-            xMapName = ""
+            sMapName = ""
             Dim sConfigFilePath As String = IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\" + dra.Name + "\careerSavegame.xml")
             If Not IO.File.Exists(sConfigFilePath) Then
                 ' With Sorted set, the "ZZZ_" prefix pushes savegames without careerSavegame.xml
                 ' to the end of the list.
-                xMapName = "ZZZ_No Map - "
+                sMapName = "ZZZ_No Map - "
             Else
-                Dim table As IEnumerable(Of XAttribute) = XDocument.Load(sConfigFilePath).Root.Attributes("mapId")
-                For Each xAttr As XAttribute In table
+                Dim xMapIds As IEnumerable(Of XAttribute) = XDocument.Load(sConfigFilePath).Root.Attributes("mapId")
+                For Each xAttr As XAttribute In xMapIds
                     ' The map label is mapId up to its first dot. For example, "abc.def" becomes
                     ' "abc -", and the item reads "abc -savegame1".
-                    xMapName = (xAttr.Value.ToString.Split("."c))(0) & " -"
+                    sMapName = xAttr.Value.Split("."c)(0) & " -"
                 Next
             End If
-            ComboBox2.Items.Add(xMapName + dra.Name)
+            ComboBox2.Items.Add(sMapName + dra.Name)
         Next dra
 
 
@@ -68,19 +68,19 @@ Public Class savegameviewer
         Dim indexItem As Integer = ComboBox2.SelectedIndex
         ' The savegame folder name after the last hyphen is stored. For "abc -savegame1" that is
         ' "savegame1".
-        Dim selItemaa As Object = ComboBox2.SelectedItem.ToString.Split("-"c).Last.Trim
-        My.Settings.SaveGame = selItemaa.ToString
+        Dim sSelectedItem As String = ComboBox2.SelectedItem.ToString.Split("-"c).Last.Trim
+        My.Settings.SaveGame = sSelectedItem
         My.Settings.Save()
-        MessageBox.Show("Selected Item Text: " & selItemaa.ToString & vbCrLf & "Index: " & indexItem.ToString)
+        MessageBox.Show("Selected Item Text: " & sSelectedItem & vbCrLf & "Index: " & indexItem.ToString)
     End Sub
 
     Private Sub ComboBox3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox3.SelectedIndexChanged
         Dim indexItem As Integer = ComboBox3.SelectedIndex
-        Dim selItemaa As Object = ComboBox3.SelectedItem.ToString
+        Dim sSelectedItem As String = ComboBox3.SelectedItem.ToString
         ' The stored value is the profile folder name.
-        My.Settings.ProfileGame = selItemaa.ToString
+        My.Settings.ProfileGame = sSelectedItem
         My.Settings.Save()
-        MessageBox.Show("Selected Item Text: " & selItemaa.ToString & vbCrLf & "Index: " & indexItem.ToString)
+        MessageBox.Show("Selected Item Text: " & sSelectedItem & vbCrLf & "Index: " & indexItem.ToString)
 
     End Sub
 
