@@ -7,7 +7,7 @@ Public Class NewProfileDialog
 
     Dim ci As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CurrentCulture
 
-    Private Sub cbCopyOf_CheckedChanged(sender As Object, e As EventArgs) Handles checkbCopyOf.CheckedChanged
+    Private Sub checkbCopyOf_CheckedChanged(sender As Object, e As EventArgs) Handles checkbCopyOf.CheckedChanged
         If checkbCopyOf.Checked Then
             combobCopySource.Enabled = True
         Else
@@ -41,7 +41,7 @@ Public Class NewProfileDialog
         ' only set of profile names this dialog holds. The comparison ignores case.
         If checkbCopyOf.Checked = True Then
             For Each element As Object In combobCopySource.Items
-                If element.ToString.ToLower = txtProfileName.Text.ToLower = True Then
+                If element.ToString.ToLower = txtProfileName.Text.ToLower Then
                     MsgBox(ResourceManager.GetString("profileExists", ci), MsgBoxStyle.Information)
                     Return
                 End If
@@ -56,8 +56,7 @@ Public Class NewProfileDialog
     Private Function _ClearProfileName(ByVal sProfilename As String) As String
 
         ' For example, "my/profile?" ends up as "myprofile".
-        Dim strPattern = New String(System.IO.Path.GetInvalidPathChars())
-        For Each c As Char In strPattern
+        For Each c As Char In System.IO.Path.GetInvalidPathChars()
             sProfilename = sProfilename.Replace(c.ToString(), "")
         Next c
 

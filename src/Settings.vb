@@ -7,10 +7,8 @@ Public Class Settings
         Me.Close()
     End Sub
     Private Sub saveThisSettings()
-        Dim x As Boolean
         ' The fourth value is stored as "True" or "False".
-        x = XMLSettings.savesettings(txtConfigFile.Text, txtModRepo.Text, txtGameExecutable.Text, cbGameControl.Checked.ToString())
-        If x = False Then
+        If XMLSettings.savesettings(txtConfigFile.Text, txtModRepo.Text, txtGameExecutable.Text, cbGameControl.Checked.ToString()) = False Then
             MsgBox("Failed to save the settings!")
         End If
     End Sub
