@@ -34,9 +34,8 @@ Public Class savegameviewer
             .SelectedIndex = -1
             .Sorted = True
         End With
-        Dim sMapName As String = ""
         For Each dra As IO.DirectoryInfo In diar1
-            sMapName = ""
+            Dim sMapName As String = ""
             Dim sConfigFilePath As String = IO.Path.Combine(My.Settings.DocsPath + "\my games\FarmingSimulator2015\" + dra.Name + "\careerSavegame.xml")
             If Not IO.File.Exists(sConfigFilePath) Then
                 ' With Sorted set, the "ZZZ_" prefix pushes savegames without careerSavegame.xml
